@@ -1,0 +1,11 @@
+''' <summary>Stores (table TENPO).</summary>
+Public Class clsTENPO
+    Inherits clsDataBase
+
+    Public mintKAISYA As Integer
+
+    ''' <summary>Clears dtb and fills its CD, NM with the company's stores.</summary>
+    Public Function fncSQL_DataTable_Index_Get(ByVal dtb As DataTable) As Boolean
+        Return fncFillIndex(dtb, "select CD, nvl(NM, ' ') as NM from TENPO where KAISYA = :KAISYA order by CD", "KAISYA", mintKAISYA)
+    End Function
+End Class
