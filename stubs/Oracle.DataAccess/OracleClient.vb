@@ -77,7 +77,7 @@ Namespace Oracle.DataAccess.Client
         End Sub
 
         Public Function BeginTransaction() As OracleTransaction
-            Return New OracleTransaction(Me, Inner.BeginTransaction())
+            Return New OracleTransaction(Inner.BeginTransaction())
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -86,21 +86,11 @@ Namespace Oracle.DataAccess.Client
     End Class
 
     Public Class OracleTransaction
-        Implements IDisposable
-
         Friend ReadOnly Inner As MySqlTransaction
-        Private ReadOnly mcnn As OracleConnection
 
-        Friend Sub New(ByVal cnn As OracleConnection, ByVal tx As MySqlTransaction)
-            mcnn = cnn
+        Friend Sub New(ByVal tx As MySqlTransaction)
             Inner = tx
         End Sub
-
-        Public ReadOnly Property Connection As OracleConnection
-            Get
-                Return mcnn
-            End Get
-        End Property
 
         Public Sub Commit()
             Inner.Commit()
@@ -109,18 +99,11 @@ Namespace Oracle.DataAccess.Client
         Public Sub Rollback()
             Inner.Rollback()
         End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Inner.Dispose()
-        End Sub
     End Class
 
     Public Class OracleParameter
         Public Property ParameterName As String
         Public Property Value As Object
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(ByVal name As String, ByVal value As Object)
             ParameterName = name
@@ -149,10 +132,6 @@ Namespace Oracle.DataAccess.Client
         Public ReadOnly Property Parameters As New OracleParameterCollection
 
         Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal sql As String)
-            CommandText = sql
         End Sub
 
         Public Sub New(ByVal sql As String, ByVal cnn As OracleConnection)
