@@ -45,27 +45,34 @@ Public Class ScreenTests
             End Sub)
     End Sub
 
+    Private Shared mintPassAsked As Integer
+
+    ''' <summary>Picks staff 2 in the staff search and answers the password dialog with the passwords in turn.</summary>
+    Private Shared Function AnswerStaff2(ParamArray passwords() As String) As Func(Of Form, Boolean)
+        mintPassAsked = 0
+        Return Function(f As Form) As Boolean
+                   If f Is gFrmMs_Get AndAlso gFrmMs_Get.lvwList.Items.Count > 0 Then
+                       For Each it As ListViewItem In gFrmMs_Get.lvwList.Items
+                           it.Selected = CLng(it.Tag) = 2
+                       Next
+                       gFrmMs_Get.btnOK.PerformClick()
+                   ElseIf f Is gobjPassWord Then
+                       gobjPassWord.txtPassWord.Text = passwords(Math.Min(mintPassAsked, passwords.Length - 1))
+                       mintPassAsked += 1
+                       gobjPassWord.btnOK.PerformClick()
+                   End If
+                   Return True
+               End Function
+    End Function
+
     <Fact>
     Public Sub Staff_UnknownCodeOpensTheSearch_PasswordIsRequired_F1SavesTheStaff()
         Run(Sub()
                 ResetDatabase()
                 WriteSettings("<Xml担当者>1<", "<Xml担当者>99<")
-                Dim intPass As Integer = 0
-                DialogHandler = Function(f As Form) As Boolean
-                                    If f Is gFrmMs_Get AndAlso gFrmMs_Get.lvwList.Items.Count > 0 Then
-                                        For Each it As ListViewItem In gFrmMs_Get.lvwList.Items
-                                            it.Selected = CLng(it.Tag) = 2
-                                        Next
-                                        gFrmMs_Get.btnOK.PerformClick()
-                                    ElseIf f Is gobjPassWord Then
-                                        intPass += 1
-                                        gobjPassWord.txtPassWord.Text = If(intPass = 1, "1111", "1234")
-                                        gobjPassWord.btnOK.PerformClick()
-                                    End If
-                                    Return True
-                                End Function
+                DialogHandler = AnswerStaff2("1111", "1234")
                 Dim frm As FrmH0553MT = OpenScreen()
-                Assert.Equal(2, intPass)
+                Assert.Equal(2, mintPassAsked)
                 Assert.Equal({"パスワードが違います。担当者入力できません"}, Messages.ToArray())
                 Assert.Equal("2", frm.CntHP.mcntHP_NAME(8))
                 Assert.Equal("佐藤　花子", frm.CntHP.mcntHP_NAME(9))
@@ -74,6 +81,30 @@ Public Class ScreenTests
                 Dim s As String = File.ReadAllText(SettingsFile, Shift_JIS)
                 Assert.Contains("<Xml担当者>2</Xml担当者>", s)
                 Assert.Contains("<Xml担当Level>1</Xml担当Level>", s)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Shift_ShowsTheSecondLayer_ShiftF1PicksTheStaff()
+        Run(Sub()
+                ResetDatabase()
+                WriteSettings()
+                DialogHandler = AnswerStaff2("1234")
+                Dim frm As FrmH0553MT = OpenScreen()
+                Dim btnF1 As Control = frm.CntFP.Controls("btnF01")
+                PressKey(frm.MrsMeisai, Keys.ShiftKey)
+                Assert.Equal("F1 " & vbCrLf & "担当者", btnF1.Text)
+                ReleaseKey(frm.MrsMeisai, Keys.ShiftKey)
+                Assert.Equal("F1" & vbCrLf & "終了", btnF1.Text)
+
+                PressKey(frm.MrsMeisai, Keys.ShiftKey)
+                PressKey(frm.MrsMeisai, Keys.F1)
+                ReleaseKey(frm.MrsMeisai, Keys.ShiftKey)
+                Assert.False(frm.IsDisposed)
+                Assert.Equal(1, mintPassAsked)
+                Assert.Equal("00002", frm.CntHP.mcntHP_NAME(8))
+                Assert.Equal("佐藤　花子", frm.CntHP.mcntHP_NAME(9))
+                Assert.Equal(2L, glngIni担当者)
             End Sub)
     End Sub
 
@@ -145,6 +176,28 @@ Public Class ScreenTests
                 Assert.Equal(1, frm.MrsMeisai.RowCount)
                 Assert.Equal(0, CInt(Cell(frm, 0, "MAKER")))
                 Assert.False(frm.CntFP.mcntFPintF_FUNC(12))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F6_PrintsToThePdfPrinter()
+        Run(Sub()
+                Dim dtmStart As Date = Now
+                Dim strDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+                ResetDatabase()
+                WriteSettings()
+                Dim frm As FrmH0553MT = OpenScreen()
+                EnterRows(frm, "200", "B-200", "2500")
+                PressKey(frm.MrsMeisai, Keys.F6)
+                Assert.Empty(Messages)
+                Assert.Equal("印刷が終了しました。", frm.CntFP.Controls("lblMsg").Text)
+                ' cups-pdf writes the job into ~/PDF some seconds later.
+                Dim printed As Func(Of Boolean) = Function() Directory.Exists(strDir) AndAlso Directory.GetFiles(strDir, "*.pdf").Any(Function(f) File.GetLastWriteTime(f) >= dtmStart)
+                Dim sw As Stopwatch = Stopwatch.StartNew()
+                Do Until printed() OrElse sw.Elapsed.TotalSeconds > 30
+                    Pump(500)
+                Loop
+                Assert.True(printed(), "no new PDF in " & strDir)
             End Sub)
     End Sub
 

@@ -163,6 +163,12 @@ Public Module Ui
         Pump(100)
     End Sub
 
+    ''' <summary>A key released in the grid.</summary>
+    Public Sub ReleaseKey(ByVal grid As Control, ByVal key As Keys)
+        Send(KeyTarget(grid), &H101, CInt(key), 0)
+        Pump(100)
+    End Sub
+
     ''' <summary>Text typed into the grid's current cell, then Enter.</summary>
     Public Sub TypeAndEnter(ByVal grid As Control, ByVal text As String)
         Dim d As DataGridView = DirectCast(grid.Controls(0), DataGridView)
