@@ -905,7 +905,7 @@ Public Class FrmH0553MT
         Else
 
             arrData = Split(mXml画面定義.Xml年月日５, ",")
-            Call sub各項目定義変換処理(arrData, 23)
+            Call sub各項目定義変換処理(arrData, 24)
 
 
         End If

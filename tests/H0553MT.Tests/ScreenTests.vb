@@ -33,6 +33,8 @@ Public Class ScreenTests
                     Assert.Equal(captions(i), Grid(frm).Columns(names(i)).HeaderText)
                 Next
                 Assert.Equal(1, frm.MrsMeisai.RowCount)
+                Assert.Equal("年月日４*: ", gudt項目Data(23).mstrName)
+                Assert.Equal("年月日５*: ", gudt項目Data(24).mstrName)
                 PressKey(frm.MrsMeisai, Keys.F1)
                 Assert.True(frm.IsDisposed)
 
