@@ -487,7 +487,7 @@ Public Class FrmH0553MT
         mblnFkeyUse(F中止) = True
         mblnFkeyUse(F印字) = False
 
-        mblnFkeyUse(6) = True
+        mblnFkeyUse(F一括設定) = True
 
         mblnFkeyUse(F検索) = False
         mblnFkeyUse(F実行) = True
@@ -500,14 +500,14 @@ Public Class FrmH0553MT
 
         Select Case enmMode
             Case 処理Mode.新規
-                mblnFkeyUse(6) = True
+                mblnFkeyUse(F一括設定) = True
                 mblnFkeyUse(F対象) = True
                 mblnFkeyUse(F対外) = True
                 mblnFkeyUse(F削消) = True
                 mblnFkeyUse(F削除) = True
 
             Case 処理Mode.変更
-                mblnFkeyUse(6) = True
+                mblnFkeyUse(F一括設定) = True
                 mblnFkeyUse(F対象) = True
                 mblnFkeyUse(F対外) = True
                 mblnFkeyUse(F削消) = True
@@ -515,13 +515,13 @@ Public Class FrmH0553MT
 
 
             Case 処理Mode.削除
-                mblnFkeyUse(6) = False
+                mblnFkeyUse(F一括設定) = False
 
 
             Case 処理Mode.Free
-                mblnFkeyUse(6) = True
-                mblnFkeyUse(9) = True
-                mblnFkeyUse(10) = True
+                mblnFkeyUse(F一括設定) = True
+                mblnFkeyUse(F対象) = True
+                mblnFkeyUse(F対外) = True
 
                 mblnFkeyUse(F削消) = True
                 mblnFkeyUse(F削除) = True
@@ -2653,13 +2653,13 @@ Public Class FrmH0553MT
                     ' UKEI = (new UKIN - old UKIN) * stock quantity, so it is negative for a price
                     ' cut. KUBN 11 (cut) flips the sign to store a positive amount. Example: old
                     ' 1000, new 800, stock 5 gives UKEIS -1000, stored as 1000.
-                    Case 11
+                    Case F検索
                         .decUKIN = CInt(Row("UKIN"))
                         .decUKINS = CInt(Row("UKINS"))
                         .decUKEI = CInt(Row("UKEI")) * -1
                         .decUKEIS = CInt(Row("UKEIS")) * -1
                     ' KUBN 12 is a price rise, where UKEI is already positive and is stored as is.
-                    Case 12
+                    Case F実行
                         .decUKIN = CInt(Row("UKIN"))
                         .decUKINS = CInt(Row("UKINS"))
                         .decUKEI = CInt(Row("UKEI"))
@@ -3066,12 +3066,12 @@ Public Class FrmH0553MT
             mblnFkeyUse(F表示) = False
             mblnFkeyUse(F印字) = False
             mblnFkeyUse(FＰＤＦ) = False
-            mblnFkeyUse(6) = False
+            mblnFkeyUse(F一括設定) = False
             mblnFkeyUse(F検索) = False
             mblnFkeyUse(F実行) = False
             mblnFkeyUse(F担当) = True
             mblnFkeyUse(F設定) = False
-            mblnFkeyUse(9) = False
+            mblnFkeyUse(F対象) = False
             mblnFkeyUse(F対外) = False
 
             mblnFkeyUse(F削消) = False
@@ -3214,11 +3214,11 @@ Public Class FrmH0553MT
         ' The second row appears only after the first row's item number is accepted, so this
         ' enables preview, print, PDF, cancel and run once there is a usable row.
         If MrsMeisai.RowCount = 2 Then
-            mblnFkeyUse(3) = True
-            mblnFkeyUse(5) = True
-            mblnFkeyUse(6) = True
-            mblnFkeyUse(7) = True
-            mblnFkeyUse(12) = True
+            mblnFkeyUse(F中止) = True
+            mblnFkeyUse(F表示) = True
+            mblnFkeyUse(F印字) = True
+            mblnFkeyUse(FＰＤＦ) = True
+            mblnFkeyUse(F実行) = True
 
             Call subFkey_Function()
         End If
