@@ -1147,8 +1147,8 @@ Public Class FrmH0553MT
                 ' Slots 16, 25 and 26 keep their range as text because their bounds are not
                 ' numeric; all others go through CLng, which throws on text.
                 Case 16, 25, 26
-                    .mstrInitFrom = CStr(strData(13))
-                    .mstrInitTo = Trim(CStr(strData(14)))
+                    .mstrInitFrom = strData(13)
+                    .mstrInitTo = Trim(strData(14))
 
                 Case Else
                     .mlngInitFrom = CLng(strData(13))
@@ -1385,10 +1385,9 @@ Public Class FrmH0553MT
     Function fncGetNM_MyTable(ByVal dtb As DataTable, ByVal objCD As Object) As String
         Dim objKeys(0) As Object
         Dim drw As DataRow
-        Const NM_NG = C_NM_NG
         ' A missing key returns C_NM_NG, which callers compare against; a missing table returns an
         ' empty string instead.
-        fncGetNM_MyTable = NM_NG
+        fncGetNM_MyTable = C_NM_NG
 
 
         If dtb Is Nothing Then
@@ -2598,9 +2597,7 @@ Public Class FrmH0553MT
                 ReDim .mudtM(-1)
                 .mintM_udt_Max = 0
 
-                Dim int_PRSEQ As Integer
-                int_PRSEQ = CInt(Row("PR_SEQ"))
-                .mintMoniterSEQ = int_PRSEQ
+                .mintMoniterSEQ = CInt(Row("PR_SEQ"))
 
                 With .mudtKey
                     .intKAISYA = gintIni会社
@@ -3106,7 +3103,7 @@ Public Class FrmH0553MT
         Dim intM_Row As Integer
 
         With MrsMeisai
-            intM_Row = CType(.CurrentRow, Section).Index
+            intM_Row = .CurrentRow.Index
             intColumn = .CurrentCell.CellIndex
         End With
 
@@ -3169,12 +3166,12 @@ Public Class FrmH0553MT
                                 MrsMeisai.AllowUserToAddRows = False
                                 ' The new row's number is one-based: a current index of 0 gives
                                 ' "2".
-                                MrsMeisai(CType(MrsMeisai.CurrentRow, GrapeCity.Win.MultiRow.Section).Index + 1, "GYO").Value = Format(CType(MrsMeisai.CurrentRow, GrapeCity.Win.MultiRow.Section).Index + 2, "#0")
+                                MrsMeisai(MrsMeisai.CurrentRow.Index + 1, "GYO").Value = Format(MrsMeisai.CurrentRow.Index + 2, "#0")
                             ElseIf CInt(MrsMeisai(MrsMeisai.RowCount - 1, "MAKER").Value) <> 0 Then
                                 MrsMeisai.AllowUserToAddRows = True
                                 MrsMeisai.RowCount = MrsMeisai.RowCount + 1
                                 MrsMeisai.AllowUserToAddRows = False
-                                MrsMeisai(CType(MrsMeisai.CurrentRow, GrapeCity.Win.MultiRow.Section).Index + 1, "GYO").Value = Format(CType(MrsMeisai.CurrentRow, GrapeCity.Win.MultiRow.Section).Index + 2, "#0")
+                                MrsMeisai(MrsMeisai.CurrentRow.Index + 1, "GYO").Value = Format(MrsMeisai.CurrentRow.Index + 2, "#0")
 
                             End If
                             gintNextCell = -1
@@ -3233,10 +3230,10 @@ Public Class FrmH0553MT
 
                     ' The delete mark is toggled here on click; deleted rows are skipped by the
                     ' duplicate check, the reports and the run.
-                    If CType(MrsMeisai(CType(.CurrentRow, GrapeCity.Win.MultiRow.Section).Index, "chkDelete").Value, Boolean) = False Then
-                        MrsMeisai(CType(.CurrentRow, GrapeCity.Win.MultiRow.Section).Index, "chkDelete").Value = True
+                    If CType(MrsMeisai(.CurrentRow.Index, "chkDelete").Value, Boolean) = False Then
+                        MrsMeisai(.CurrentRow.Index, "chkDelete").Value = True
                     Else
-                        MrsMeisai(CType(.CurrentRow, GrapeCity.Win.MultiRow.Section).Index, "chkDelete").Value = False
+                        MrsMeisai(.CurrentRow.Index, "chkDelete").Value = False
                     End If
 
             End Select
@@ -3258,14 +3255,14 @@ Public Class FrmH0553MT
                     If gintNextCell = -1 Then
                         CntFP.mcntFPstrMsg = "品番コードを入力してください"
                     Else
-                        .CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(CType(.CurrentRow, Section).Index, gintNextCell)
+                        .CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(.CurrentRow.Index, gintNextCell)
                     End If
 
                 Case "NEW_UKINS"
                     If gintNextCell = -1 Then
                         CntFP.mcntFPstrMsg = "新売価を入力してください"
                     Else
-                        .CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(CType(.CurrentRow, Section).Index, gintNextCell)
+                        .CurrentCellPosition = New GrapeCity.Win.MultiRow.CellPosition(.CurrentRow.Index, gintNextCell)
                     End If
 
             End Select
