@@ -1980,7 +1980,7 @@ Public Class FrmH0553MT
 #End Region
 #Region " 対象品番データ取得"
     Private Function Fnc対象商品_Get() As Boolean
-        Dim intRtnCn As Boolean = True
+        Dim blnRtnCn As Boolean = True
         Dim intRwn As Integer
         Dim intRwn2 As Integer
 
@@ -2050,12 +2050,12 @@ Public Class FrmH0553MT
 
                     Next
                 Else
-                    intRtnCn = False
+                    blnRtnCn = False
                 End If
             Next
         End With
 
-        Return intRtnCn
+        Return blnRtnCn
 
     End Function
 #End Region
@@ -2128,7 +2128,7 @@ Public Class FrmH0553MT
 
 
             Dim objView As DataView = gdtbMain.DefaultView
-            Dim gdtbBaihen_work As DataTable = gdtbMain.Clone()
+            Dim gdtbMain_work As DataTable = gdtbMain.Clone()
             ' Products are collected in this order (cuts before rises, then maker and item
             ' number). gdtbMain is replaced by the sorted copy, and the original is cleared.
             Dim sortExpr As String = " KUBN , MAKER , HINBAN "
@@ -2140,12 +2140,12 @@ Public Class FrmH0553MT
 
             Dim objView_Work As DataRowView
             For Each objView_Work In objView
-                gdtbBaihen_work.ImportRow(objView_Work.Row)
+                gdtbMain_work.ImportRow(objView_Work.Row)
             Next
 
             gdtbMain.Clear()            ' 一旦削除
 
-            gdtbMain = gdtbBaihen_work       ' ソート済みデータを移し変える.
+            gdtbMain = gdtbMain_work       ' ソート済みデータを移し変える.
 
             Fnc実行処理_Go = Fnc対象商品_Get()
 
@@ -2161,7 +2161,7 @@ Public Class FrmH0553MT
             Me.CntFP.Refresh()
 
             Dim objView2 As DataView = gdtbBaihen.DefaultView
-            Dim gdtbBaihen_work2 As DataTable = gdtbBaihen.Clone()
+            Dim gdtbBaihen_work As DataTable = gdtbBaihen.Clone()
             ' Sorting by KUBN then store is what lets Fnc振替_前処理 give one slip number per (KUBN,
             ' store) pair.
             Dim sortExpr2 As String = " KUBN , " & " TENPO "
@@ -2174,11 +2174,11 @@ Public Class FrmH0553MT
 
             Dim objView_Work2 As DataRowView
             For Each objView_Work2 In objView2
-                gdtbBaihen_work2.ImportRow(objView_Work2.Row)
+                gdtbBaihen_work.ImportRow(objView_Work2.Row)
             Next
 
             gdtbBaihen.Clear()          ' 一旦削除
-            gdtbBaihen = gdtbBaihen_work2 ' ソート済みデータを移し変える.
+            gdtbBaihen = gdtbBaihen_work ' ソート済みデータを移し変える.
 
 
             Fnc実行処理_Go = Fnc振替_前処理()
@@ -2299,7 +2299,7 @@ Public Class FrmH0553MT
     Private Function Fnc振替_前処理() As Boolean
         Fnc振替_前処理 = True
 
-        Dim Row As Integer
+        Dim intRow As Integer
         Dim intSyorikbn As Integer
         Dim int_SEQ As Integer
         Dim int_PRSEQ As Integer
@@ -2312,8 +2312,8 @@ Public Class FrmH0553MT
         Dim p_dr_b As DataRow
 
 
-        For Row = 0 To gdtbBaihen.Rows.Count - 1
-            p_dr_b = gdtbBaihen.Rows(Row)
+        For intRow = 0 To gdtbBaihen.Rows.Count - 1
+            p_dr_b = gdtbBaihen.Rows(intRow)
 
             intSyorikbn = CInt(p_dr_b("KUBN"))
             int_Tenpo = CInt(p_dr_b("TENPO"))
